@@ -2,7 +2,7 @@ Public Class CashPageTests
 
     ' Adds a department, as the back office's other part does, and returns its ID.
     Private Shared Function NewDept() As String
-        Dim mysql = Process.Start(New ProcessStartInfo("mysql", "-N pos -e ""INSERT INTO ProductDept (ProductDeptCode, ProductDeptName, CashTypeID) VALUES ('D9', 'Petty cash', 2); SELECT LAST_INSERT_ID()""") With {.RedirectStandardOutput = True})
+        Dim mysql = Process.Start(New ProcessStartInfo("mysql", "-N -h 127.0.0.1 -u pos -ppos pos -e ""INSERT INTO ProductDept (ProductDeptCode, ProductDeptName, CashTypeID) VALUES ('D9', 'Petty cash', 2); SELECT LAST_INSERT_ID()""") With {.RedirectStandardOutput = True})
         Return mysql.StandardOutput.ReadToEnd().Trim()
     End Function
 
@@ -10,11 +10,15 @@ Public Class CashPageTests
         Return "/CashOut/Cash.aspx?ProductDeptID=" & dept & "&CashTypeID=2"
     End Function
 
-    ' Signs in through the stand-in and opens the page of a new department.
+    ' Signs in through the stand-in, which goes on to the department's page.
+    Private Shared Sub SignIn(b As Browser, dept As String)
+        b.Open("/Login.aspx?StaffID=7&ReturnUrl=" & Uri.EscapeDataString(Page(dept)))
+    End Sub
+
     Private Shared Function SignedIn(ByRef dept As String) As Browser
         dept = NewDept()
         Dim b As New Browser
-        b.Open("/Login.aspx?StaffID=7&ReturnUrl=" & Uri.EscapeDataString(Page(dept)))
+        SignIn(b, dept)
         Return b
     End Function
 
@@ -30,7 +34,7 @@ Public Class CashPageTests
         b.Open(Page(dept))
         Assert.Equal("/Login.aspx", b.Url.AbsolutePath)
         Assert.DoesNotContain("A1", b.Html)
-        b.Open("/Login.aspx?StaffID=7&ReturnUrl=" & Uri.EscapeDataString(Page(dept)))
+        SignIn(b, dept)
         Assert.Equal({"A1"}, b.Codes())
     End Sub
 
