@@ -26,6 +26,14 @@ Public Class CashPageTests
         b.Post("txtCode", code, "txtName", "Name " & code, "txtOrdering", ordering, "txtDescript", "About " & code, "btnSave", "Save")
     End Sub
 
+    ' A new department's page with the items A1 and B2 saved.
+    Private Shared Function WithTwoItems() As Browser
+        Dim b = SignedIn(Nothing)
+        Save(b, "A1", "1")
+        Save(b, "B2", "2")
+        Return b
+    End Function
+
     <Fact>
     Public Sub VisitorWithoutStaffIDIsSentToSignInUntilSignedIn()
         Dim dept As String = Nothing
@@ -68,9 +76,7 @@ Public Class CashPageTests
 
     <Fact>
     Public Sub EditFillsTheFormFromTheRowAndShowsUpdateAndCancel()
-        Dim b = SignedIn(Nothing)
-        Save(b, "A1", "1")
-        Save(b, "B2", "2")
+        Dim b = WithTwoItems()
         b.Post("__EVENTTARGET", b.Link("lnkEdit", 1))
         Assert.Equal({"B2", "Name B2", "2", "About B2"}, {b.Box("txtCode"), b.Box("txtName"), b.Box("txtOrdering"), b.Box("txtDescript")})
         Assert.Contains("name=""btnUpdate""", b.Html)
@@ -80,9 +86,7 @@ Public Class CashPageTests
 
     <Fact>
     Public Sub UpdateSavesTheEditedItem()
-        Dim b = SignedIn(Nothing)
-        Save(b, "A1", "1")
-        Save(b, "B2", "2")
+        Dim b = WithTwoItems()
         b.Post("__EVENTTARGET", b.Link("lnkEdit", 1))
         b.Post("txtCode", "B0", "txtOrdering", "0", "btnUpdate", "Update")
         Assert.Equal({"B0", "A1"}, b.Codes())
@@ -103,9 +107,7 @@ Public Class CashPageTests
 
     <Fact>
     Public Sub DeleteRemovesTheItem()
-        Dim b = SignedIn(Nothing)
-        Save(b, "A1", "1")
-        Save(b, "B2", "2")
+        Dim b = WithTwoItems()
         b.Post("__EVENTTARGET", b.Link("lnkDeleted", 0))
         Assert.Equal({"B2"}, b.Codes())
         b.Open(b.Url.PathAndQuery)
