@@ -15,7 +15,7 @@ Partial Public Class CashOut_Cash
             objCnn = objDB.EstablishConnection
             If Not Page.IsPostBack Then
                 ShowCashDept()
-                ShopCash()
+                ShowCash()
 
 
             End If
@@ -37,7 +37,7 @@ Partial Public Class CashOut_Cash
         End If
     End Sub
 
-    Sub ShopCash()
+    Sub ShowCash()
         Dim dt As DataTable
         dt = pRoMiseCashInCashOutClass.ClsCashInOut.ListCashSubDept(objDB, objCnn, Request.QueryString("ProductDeptID"), -1)
         If dt.Rows.Count > 0 Then
@@ -66,7 +66,7 @@ Partial Public Class CashOut_Cash
         Try
             Dim msg As String = ""
             pRoMiseCashInCashOutClass.ClsCashInOut.InsertCashSubDept(objDB, objCnn, Request.QueryString("ProductDeptID"), txtCode.Text, txtName.Text, Request.QueryString("CashTypeID"), txtOrdering.Text, txtDescript.Text, msg)
-            ShopCash()
+            ShowCash()
             txtName.Text = ""
             txtDescript.Text = ""
             txtCode.Text = ""
@@ -115,7 +115,7 @@ Partial Public Class CashOut_Cash
         ElseIf e.CommandName = "cmDeleted" Then
             Try
                 pRoMiseCashInCashOutClass.ClsCashInOut.DeletedCashSubDept(objDB, objCnn, intid)
-                ShopCash()
+                ShowCash()
                 txtName.Text = ""
                 txtDescript.Text = ""
                 txtCode.Text = ""
@@ -141,7 +141,7 @@ Partial Public Class CashOut_Cash
     End Sub
 
     Protected Sub btnCancel_Click(sender As Object, e As System.EventArgs) Handles btnCancel.Click
-        ShopCash()
+        ShowCash()
         txtName.Text = ""
         txtDescript.Text = ""
         txtCode.Text = ""
@@ -154,7 +154,7 @@ Partial Public Class CashOut_Cash
     Protected Sub btnUpdate_Click(sender As Object, e As System.EventArgs) Handles btnUpdate.Click
         Try
             pRoMiseCashInCashOutClass.ClsCashInOut.UpdateCashSubDept(objDB, objCnn, Request.QueryString("ProductDeptID"), Hidden1.Value, txtCode.Text, txtName.Text, txtOrdering.Text, txtDescript.Text)
-            ShopCash()
+            ShowCash()
             txtName.Text = ""
             txtDescript.Text = ""
             txtCode.Text = ""
