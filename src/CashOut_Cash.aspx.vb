@@ -77,7 +77,7 @@ Partial Public Class CashOut_Cash
     End Sub
 
     Protected Sub gvResult_RowCommand(sender As Object, e As System.Web.UI.WebControls.GridViewCommandEventArgs) Handles gvResult.RowCommand
-        Dim intid As Integer = CInt(gvResult.DataKeys(Int32.Parse(e.CommandArgument.ToString())).Value.ToString())
+        Dim intid As Integer = CInt(gvResult.DataKeys(Int32.Parse(e.CommandArgument.ToString())).Value)
         Hidden1.Value = intid
         If e.CommandName = "cmEdit" Then
             Dim dt As DataTable
