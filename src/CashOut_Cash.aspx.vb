@@ -131,11 +131,11 @@ Partial Public Class CashOut_Cash
 
     Protected Sub gvResult_RowDataBound(sender As Object, e As System.Web.UI.WebControls.GridViewRowEventArgs) Handles gvResult.RowDataBound
         If e.Row.RowType = DataControlRowType.DataRow Then
-            Dim lb As LinkButton = DirectCast(e.Row.Cells(0).FindControl("lnkEdit"), LinkButton)
-            Dim lb2 As LinkButton = DirectCast(e.Row.Cells(0).FindControl("lnkDeleted"), LinkButton)
-            lb.CommandArgument = Index.ToString()
-            lb2.Attributes.Add("onclick", "javascript:return confirm('Do you want to delete?')")
-            lb2.CommandArgument = Index.ToString()
+            Dim lnkEdit As LinkButton = DirectCast(e.Row.Cells(0).FindControl("lnkEdit"), LinkButton)
+            Dim lnkDeleted As LinkButton = DirectCast(e.Row.Cells(0).FindControl("lnkDeleted"), LinkButton)
+            lnkEdit.CommandArgument = Index.ToString()
+            lnkDeleted.Attributes.Add("onclick", "javascript:return confirm('Do you want to delete?')")
+            lnkDeleted.CommandArgument = Index.ToString()
             Index += 1
         End If
     End Sub
